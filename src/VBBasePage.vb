@@ -36,7 +36,7 @@ Public Class VBBasePage
         End If
         Dim form As New POLSTForm
         If polstFormId <> -1 Then
-            form = participant.POLSTForms.Where(Function(p) (p.PolstFormId = polstFormId)).FirstOrDefault
+            form = If(participant.POLSTForms.Where(Function(p) (p.PolstFormId = polstFormId)).FirstOrDefault, form)
         End If
 
         If polstFormId = -1 OrElse form.RegistryFormVersionId = POLSTForm.RegistryFormVersion._2011Format Then
