@@ -21,8 +21,8 @@ Public Class VBBasePage
     Public Function ParticipantHasPendingForm() As Boolean
         Dim result As Boolean = False
         If objParticipant.POLSTForms.Count > 0 Then
-            Dim lastPolstForm As POLSTForm = objParticipant.POLSTForms.Where(Function(p) (p.FormStatus = POLSTForm.Registry_Form_Status._Pending)).FirstOrDefault()
-            If lastPolstForm IsNot Nothing Then
+            Dim pendingPolstForm As POLSTForm = objParticipant.POLSTForms.Where(Function(p) (p.FormStatus = POLSTForm.Registry_Form_Status._Pending)).FirstOrDefault()
+            If pendingPolstForm IsNot Nothing Then
                 result = True
             End If
         End If
